@@ -65,6 +65,7 @@ Public Class DAL_GLHeadCode
                 colParam = New Collection
 
                 DSObj = .FuncSPRtnDS(StrUnqID, "FAS_SGLHEADCODELIST")
+                p_Result = 0
                 If DSObj.Tables.Count > 0 Then
                     If (DSObj.Tables(0).Rows.Count > 0) Then
                         p_Result = -1

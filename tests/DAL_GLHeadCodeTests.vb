@@ -1,14 +1,23 @@
 ' Needs the database of stubs/sqlserver.sh. The cases share its head-code table, so they stay in one class.
 Public Class DAL_GLHeadCodeTests
 
-    Private Shared Sub PutHeadCodes(ParamArray Codes() As String)
+    Private Shared Function OpenConn() As MySqlConnection
         Dim StrConn As String = Environment.GetEnvironmentVariable("WELNONO_CONNSTR")
         If String.IsNullOrEmpty(StrConn) Then StrConn = "Server=localhost;Database=welnono_fas;User ID=welnono;Password=welnono"
-        Using Conn As New MySqlConnection(StrConn)
-            Conn.Open()
-            Using Cmd As New MySqlCommand("DELETE FROM FAS_GLHEADCODE", Conn)
-                Cmd.ExecuteNonQuery()
-            End Using
+        Dim Conn As New MySqlConnection(StrConn)
+        Conn.Open()
+        Return Conn
+    End Function
+
+    Private Shared Sub RunSql(ByVal StrSql As String)
+        Using Conn = OpenConn(), Cmd As New MySqlCommand(StrSql, Conn)
+            Cmd.ExecuteNonQuery()
+        End Using
+    End Sub
+
+    Private Shared Sub PutHeadCodes(ParamArray Codes() As String)
+        RunSql("DELETE FROM FAS_GLHEADCODE")
+        Using Conn = OpenConn()
             For Each Code In Codes
                 Using Cmd As New MySqlCommand("INSERT INTO FAS_GLHEADCODE (HEADCODE, HEADNAME) VALUES (@code, @name)", Conn)
                     Cmd.Parameters.AddWithValue("@code", Code)
@@ -33,6 +42,19 @@ Public Class DAL_GLHeadCodeTests
     Public Sub NoRowsGiveZeroAndNoXml()
         PutHeadCodes()
         Assert.Equal(New String() {"0", Nothing, Nothing}, New DAL_GLHeadCode().FnFetchHeadDetl("U1"))
+    End Sub
+
+    <Fact>
+    Public Sub NoTableAfterRowsGivesZero()
+        PutHeadCodes("1000")
+        Dim ObjDAL As New DAL_GLHeadCode()
+        Assert.Equal("-1", ObjDAL.FnFetchHeadDetl("U1")(0))
+        RunSql("CREATE OR REPLACE PROCEDURE FAS_SGLHEADCODELIST() BEGIN END")
+        Try
+            Assert.Equal(New String() {"0", Nothing, Nothing}, ObjDAL.FnFetchHeadDetl("U1"))
+        Finally
+            RunSql(IO.File.ReadAllText("../../../../src/schema.sql"))
+        End Try
     End Sub
 
     <Fact>
